@@ -1,0 +1,212 @@
+Imports WinManager.Common
+
+Namespace Windows
+''' <summary>
+''' Instance members read the window named by WindowManager.Application.ActiveWindow.Title. The
+''' Shared overloads use the title passed in.
+''' </summary>
+Public Class WindowPosition
+
+    Public ReadOnly Property Width() As Integer
+        Get
+            Try
+                Return CType(WindowManager.AutoItx.WinGetPosWidth(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+            Catch ex As Exception
+                ' -1 marks any failure. For Left, Top, X and Y it can also be a real off-screen
+                ' position.
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Width(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return CType(WindowManager.AutoItx.WinGetPosWidth(WindowTitle, ""), Integer)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public ReadOnly Property Height() As Integer
+        Get
+            Try
+                Return CType(WindowManager.AutoItx.WinGetPosHeight(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Height(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return CType(WindowManager.AutoItx.WinGetPosHeight(WindowTitle, ""), Integer)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public ReadOnly Property Top() As Integer
+        Get
+            Try
+                Return CType(WindowManager.AutoItx.WinGetPosY(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Top(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return CType(WindowManager.AutoItx.WinGetPosY(WindowTitle, ""), Integer)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public ReadOnly Property Left() As Integer
+        Get
+            Try
+                Return CType(WindowManager.AutoItx.WinGetPosX(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Left(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return CType(WindowManager.AutoItx.WinGetPosX(WindowTitle, ""), Integer)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public ReadOnly Property Bottom() As Integer
+        Get
+            Try
+                ' Top and Height catch their own errors, so a failure arrives here as -1 and is
+                ' added in. With Top 100 and a failed Height, the result is 99, not -1.
+                Return Me.Top + Me.Height
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Bottom(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return Top(WindowTitle) + Height(WindowTitle)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public ReadOnly Property Right() As Integer
+        Get
+            Try
+                ' Same rule as Bottom. Left 50 plus a failed Width gives 49.
+                Return Me.Left + Me.Width
+            Catch ex As Exception
+
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Right(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return Left(WindowTitle) + Width(WindowTitle)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public ReadOnly Property X() As Integer
+        Get
+            Try
+                ' Same reading as Left. X and Left always return the same value.
+                Return CType(WindowManager.AutoItx.WinGetPosX(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property X(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return CType(WindowManager.AutoItx.WinGetPosX(WindowTitle, ""), Integer)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public ReadOnly Property Y() As Integer
+        Get
+            Try
+                Return CType(WindowManager.AutoItx.WinGetPosY(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Y(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return CType(WindowManager.AutoItx.WinGetPosY(WindowTitle, ""), Integer)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Sub Move(ByVal X As Integer, ByVal Y As Integer)
+        Try
+            ' Passing -1 for width and height moves the window without changing its size.
+            WindowManager.AutoItx.WinMove(WindowManager.Application.ActiveWindow.Title, "", X, Y, -1, -1)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Public Shared Sub Move(ByVal WindowTitle As String, ByVal X As Integer, ByVal Y As Integer)
+        Try
+            WindowManager.AutoItx.WinMove(WindowTitle, "", X, Y, -1, -1)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Public Sub Resize(ByVal Width As Integer, ByVal Height As Integer)
+        Try
+            ' X and Y are read first so the window keeps its place. If they fail, -1 goes to
+            ' WinMove as the position.
+            WindowManager.AutoItx.WinMove(WindowManager.Application.ActiveWindow.Title, "", Me.X, Me.Y, Width, Height)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Public Shared Sub Resize(ByVal WindowTitle As String, ByVal Width As Integer, ByVal Height As Integer)
+        Try
+            WindowManager.AutoItx.WinMove(WindowTitle, "", X(WindowTitle), Y(WindowTitle), Width, Height)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+End Class
+End Namespace

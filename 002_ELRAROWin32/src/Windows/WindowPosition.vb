@@ -1,0 +1,271 @@
+Imports ELRARO.Win32.Windows.WindowsList
+Namespace Windows
+''' <summary>
+''' Each measure has a Shared overload that takes a window title and an instance overload that uses
+''' the active window's title at call time. Any failure returns -1.
+''' </summary>
+Public Class WindowPosition
+
+#Region "Public Properties"
+
+#Region "Width"
+
+    Public Shared Shadows ReadOnly Property Width(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                ' The empty text argument puts no condition on the window's text, so only the
+                ' title selects the window.
+                Return Common.WindowManager.AutoItx.WinGetPosWidth(WindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shadows ReadOnly Property Width() As Integer
+        Get
+            Try
+                ' The title is read fresh on each call, so the result follows whichever window is
+                ' active now.
+                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                Return Common.WindowManager.AutoItx.WinGetPosWidth(mstrWindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+#End Region
+
+#Region "Height"
+
+    Public Shared Shadows ReadOnly Property Height(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return Common.WindowManager.AutoItx.WinGetPosHeight(WindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shadows ReadOnly Property Height() As Integer
+        Get
+            Try
+                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                Return Common.WindowManager.AutoItx.WinGetPosHeight(mstrWindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+#End Region
+
+#Region "X"
+
+    Public Shared Shadows ReadOnly Property X(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return Common.WindowManager.AutoItx.WinGetPosX(WindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shadows ReadOnly Property X() As Integer
+        Get
+            Try
+                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                Return Common.WindowManager.AutoItx.WinGetPosX(mstrWindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+#End Region
+
+#Region "Y"
+
+    Public Shared Shadows ReadOnly Property Y(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return Common.WindowManager.AutoItx.WinGetPosY(WindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shadows ReadOnly Property Y() As Integer
+        Get
+            Try
+                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                Return Common.WindowManager.AutoItx.WinGetPosY(mstrWindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+#End Region
+
+#Region "Left"
+
+    ''' <summary>
+    ''' Left and Top are aliases of X and Y and return the same values.
+    ''' </summary>
+    Public Shared Shadows ReadOnly Property Left(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return Common.WindowManager.AutoItx.WinGetPosX(WindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shadows ReadOnly Property Left() As Integer
+        Get
+            Try
+                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                Return Common.WindowManager.AutoItx.WinGetPosX(mstrWindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+#End Region
+
+#Region "Top"
+
+    Public Shared Shadows ReadOnly Property Top(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                Return Common.WindowManager.AutoItx.WinGetPosY(WindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public Shadows ReadOnly Property Top() As Integer
+        Get
+            Try
+                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                Return Common.WindowManager.AutoItx.WinGetPosY(mstrWindowTitle, "")
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+#End Region
+
+#Region "Right"
+
+    Public Shared ReadOnly Property Right(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                ' The right edge is left plus width, e.g. left 100 and width 640 give 740.
+                Return Left(WindowTitle) + Width(WindowTitle)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public ReadOnly Property Right() As Integer
+        Get
+            Try
+                ' This makes two separate lookups of the active window; both must refer to the
+                ' same window for the sum to mean anything.
+                Return Left + Width
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+#End Region
+
+#Region "Bottom"
+
+    Public Shared ReadOnly Property Bottom(ByVal WindowTitle As String) As Integer
+        Get
+            Try
+                ' For example, top 50 and height 480 give bottom 530.
+                Return Top(WindowTitle) + Height(WindowTitle)
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+    Public ReadOnly Property Bottom() As Integer
+        Get
+            Try
+                Return Top + Height
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Get
+    End Property
+
+#End Region
+
+    ''' <summary>
+    ''' Passing -1 for width and height keeps the current size, so only the position changes.
+    ''' Exceptions are caught and dropped, so callers get no error.
+    ''' </summary>
+    Public Shared Overloads Sub Move(ByVal WindowTitle As String, ByVal X As Integer, ByVal Y As Integer)
+        Try
+            Common.WindowManager.AutoItx.WinMove(WindowTitle, "", X, Y, -1, -1)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Public Overloads Sub Move(ByVal X As Integer, ByVal Y As Integer)
+
+        Try
+            Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+            Common.WindowManager.AutoItx.WinMove(mstrWindowTitle, "", X, Y, -1, -1)
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+    Public Overloads Sub Resize(ByVal Width As Integer, ByVal Height As Integer)
+
+        Try
+            Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+            ' X and Y here are this instance's properties, so the active window keeps its current
+            ' position while only its size changes.
+            Common.WindowManager.AutoItx.WinMove(mstrWindowTitle, "", X, Y, Width, Height)
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+    Public Shared Overloads Sub Resize(ByVal WindowTitle As String, ByVal Width As Integer, ByVal Height As Integer)
+
+        Try
+            ' The position is read before the move so the window stays where it is; a missing
+            ' window raises nothing.
+            Common.WindowManager.AutoItx.WinMove(WindowTitle, "", X(WindowTitle), Y(WindowTitle), Width, Height)
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+#End Region
+
+End Class
+End Namespace
