@@ -41,11 +41,11 @@ Namespace Exceptions
 
             'Logging Mode
             Select Case Common.WindowManager.Settings.ExceptionSettings.LogMode
-                Case Settings.Exceptions.LoggingMode.Event
+                Case Settings.Exceptions.LoggingMode.EventLog
 
-                Case Settings.Exceptions.LoggingMode.Text
+                Case Settings.Exceptions.LoggingMode.Database
 
-                Case Settings.Exceptions.LoggingMode.Both
+                Case Settings.Exceptions.LoggingMode.XmlFile
 
             End Select
 

@@ -1,4 +1,4 @@
-Imports WinManager.Common
+Imports ELRARO.Win32.Common
 Imports System.Collections.Specialized
 
 Namespace Windows

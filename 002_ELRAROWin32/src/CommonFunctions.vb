@@ -1,0 +1,2 @@
+Public Class CommonFunctions
+End Class
