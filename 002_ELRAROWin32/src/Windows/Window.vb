@@ -315,10 +315,21 @@ Public Class Window
         Return WindowManager.AutoItx.WinGetText(WindowTitle, "")
     End Function
 
+    ''' <summary>
+    ''' Activates the window, then clicks the left button at X, Y, which the Mouse settings'
+    ''' CoordinateMode reads as relative to the window or to the screen.
+    ''' </summary>
     Public Sub Click(ByVal X As Integer, ByVal Y As Integer)
+        Click(mstrTitle, X, Y)
     End Sub
 
     Public Shared Sub Click(ByVal WindowTitle As String, ByVal X As Integer, ByVal Y As Integer)
+        Try
+            WindowManager.AutoItx.WinActivate(WindowTitle, "")
+            WindowManager.AutoItx.MouseClick("LEFT", X, Y, 1, -1)
+        Catch ex As Exception
+
+        End Try
     End Sub
 
     ''' <summary>
