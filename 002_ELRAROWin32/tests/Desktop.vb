@@ -23,3 +23,20 @@ Public Module Desktop
     End Function
 
 End Module
+
+Public Module MessageBoxes
+
+    ''' <summary>Runs the call, closing each dialog that it shows.</summary>
+    Public Sub ClosingDialogs(ByVal objCall As Action)
+        Using objTimer As New Timer With {.Interval = 300}
+            AddHandler objTimer.Tick, Sub()
+                                          For Each objDialog In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
+                                              objDialog.Close()
+                                          Next
+                                      End Sub
+            objTimer.Start()
+            objCall()
+        End Using
+    End Sub
+
+End Module

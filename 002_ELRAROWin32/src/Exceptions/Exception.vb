@@ -42,15 +42,46 @@ Namespace Exceptions
             'Logging Mode
             Select Case Common.WindowManager.Settings.ExceptionSettings.LogMode
                 Case Settings.Exceptions.LoggingMode.EventLog
+                    Dim objType As EventLogEntryType = EventLogEntryType.Information
+                    If ExceptionSeverity = ExceptionSeverity.Critical Then objType = EventLogEntryType.Error
+                    If ExceptionSeverity = ExceptionSeverity.Warning Then objType = EventLogEntryType.Warning
+                    If Not EventLog.SourceExists(EventSource) Then EventLog.CreateEventSource(EventSource, "Application")
+                    EventLog.WriteEntry(EventSource, ClassName & "." & strName & ": " & ex.ToString, objType)
 
                 Case Settings.Exceptions.LoggingMode.Database
+                    ' The table is in ExceptionLog.sql beside this file.
+                    Using objConnection As New Odbc.OdbcConnection(Common.WindowManager.Settings.ExceptionSettings.Database.ConnectionString)
+                        Dim objCommand As New Odbc.OdbcCommand("INSERT INTO ExceptionLog (LoggedAt, Severity, ClassName, MethodName, Message) VALUES (?, ?, ?, ?, ?)", objConnection)
+                        objCommand.Parameters.AddWithValue("LoggedAt", Now)
+                        objCommand.Parameters.AddWithValue("Severity", ExceptionSeverity.ToString)
+                        objCommand.Parameters.AddWithValue("ClassName", ClassName)
+                        objCommand.Parameters.AddWithValue("MethodName", strName)
+                        objCommand.Parameters.AddWithValue("Message", ex.ToString)
+                        objConnection.Open()
+                        objCommand.ExecuteNonQuery()
+                    End Using
 
                 Case Settings.Exceptions.LoggingMode.XmlFile
+                    Dim strPath As String = Common.WindowManager.Settings.ExceptionSettings.XmlFile.FullFilePath
+                    Dim objDocument As New Xml.XmlDocument
+                    If IO.File.Exists(strPath) Then
+                        objDocument.Load(strPath)
+                    Else
+                        objDocument.AppendChild(objDocument.CreateElement("Exceptions"))
+                    End If
+                    Dim objElement As Xml.XmlElement = objDocument.CreateElement("Exception")
+                    objElement.SetAttribute("LoggedAt", Now.ToString("s"))
+                    objElement.SetAttribute("Severity", ExceptionSeverity.ToString)
+                    objElement.SetAttribute("ClassName", ClassName)
+                    objElement.SetAttribute("MethodName", strName)
+                    objElement.InnerText = ex.ToString
+                    objDocument.DocumentElement.AppendChild(objElement)
+                    objDocument.Save(strPath)
 
             End Select
-
-            Throw New ArgumentException("TODO: Exception Handling")
         End Sub
+
+        Private Const EventSource As String = "ELRARO.Win32"
 
     End Class
 
