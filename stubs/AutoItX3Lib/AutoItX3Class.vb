@@ -8,6 +8,8 @@ Namespace AutoItX3Lib
 
     Public Class AutoItX3Class
 
+        ' The options as the stand-in starts them. MouseCoordMode starts at 0, the library's own
+        ' default (Mouse settings' CoordinateMode, ActiveWindow).
         Private ReadOnly mobjOptions As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase) From {
             {"WinTitleMatchMode", 1}, {"WinDetectHiddenText", 0}, {"WinWaitDelay", 250},
             {"MouseCoordMode", 0}, {"MouseClickDelay", 10}, {"MouseClickDownDelay", 10}}
