@@ -240,7 +240,8 @@ Namespace AutoItX3Lib
                                         ByVal strCommand As String, ByVal strOption1 As String, ByVal strOption2 As String) As String
             Dim objList As ListView = TryCast(FindControl(strTitle, strControl), ListView)
             If objList Is Nothing Then Return "1"
-            Select Case strCommand.ToLower()
+            strCommand = strCommand.ToLower()
+            Select Case strCommand
                 Case "getitemcount" : Return objList.Items.Count.ToString()
                 Case "getselectedcount" : Return objList.SelectedIndices.Count.ToString()
                 Case "getsubitemcount" : Return objList.Columns.Count.ToString()
@@ -256,11 +257,11 @@ Namespace AutoItX3Lib
                     Dim intFrom As Integer = CInt(strOption1)
                     Dim intTo As Integer = If(strOption2 = "", intFrom, CInt(strOption2))
                     For intRow As Integer = Math.Max(intFrom, 0) To Math.Min(intTo, objList.Items.Count - 1)
-                        objList.Items(intRow).Selected = (strCommand.ToLower() = "select")
+                        objList.Items(intRow).Selected = (strCommand = "select")
                     Next
                 Case "selectall", "selectclear"
                     For Each objItem As ListViewItem In objList.Items
-                        objItem.Selected = (strCommand.ToLower() = "selectall")
+                        objItem.Selected = (strCommand = "selectall")
                     Next
                 Case "viewchange"
                     Select Case strOption1.ToLower()
