@@ -37,6 +37,8 @@ Public Class ControlTests
             Assert.Equal(New Rectangle(20, 240, 70, 20), objForm.Controls(0).Bounds)
             Assert.Equal(-1, Controls.ControlPosition.Width(T, "Button3"))
             Assert.Equal(-1, objActive.X("Edit9"))
+            Assert.Equal(-1, objActive.Right("Edit9"))
+            Assert.Equal(-1, Controls.ControlPosition.Bottom("No such window", "ListView1"))
             Assert.True(Controls.Control.Exists(T, "TextBox1"))
             Assert.False(Controls.Control.Exists(T, "TextBox2"))
             Assert.False(Controls.Control.Exists("No such window", "TextBox1"))

@@ -63,7 +63,7 @@ Public Class WindowTests
             Assert.False(Window.Exists("No such window"))
             Assert.True(objWindow.Active)
             Assert.Equal("Hello" & vbLf, objWindow.GetText())
-            Assert.Equal(New String() {"Label", ""}, objWindow.GetClassList().Cast(Of String)())
+            Assert.Equal(New String() {"Label"}, objWindow.GetClassList().Cast(Of String)())
             Assert.Empty(Window.GetClassList("No such window"))
             Assert.Equal("Query window one", WindowManager.Application.ActiveWindow.Title)
         End Using
@@ -92,6 +92,16 @@ Public Class WindowTests
             Assert.Equal(New Rectangle(160, 130, 300, 200), objForm.Bounds)
             Assert.Equal(-1, WindowPosition.Width("No such window"))
             Assert.Equal(-1, WindowPosition.X("No such window"))
+            Assert.Equal(-1, WindowPosition.Right("No such window"))
+            Assert.Equal(-1, WindowPosition.Bottom("No such window"))
+            Assert.Equal(-1, New Window With {.Title = "No such window"}.Positioning.Right)
+            Using objOther As Form = ShowForm("Other window")
+                objOther.Bounds = New Rectangle(300, 250, 200, 100)
+                Dim objPositioning As WindowPosition = New Window With {.Title = "Position"}.Positioning
+                Assert.Equal(New Integer() {objForm.Left, objForm.Width, objForm.Bottom}, {objPositioning.X, objPositioning.Width, objPositioning.Bottom})
+                objPositioning.Move(170, 140)
+                Assert.Equal(New Point(170, 140), objForm.Location)
+            End Using
         End Using
     End Sub
 

@@ -92,9 +92,7 @@ Public Class WindowPosition
     Public ReadOnly Property Bottom() As Integer
         Get
             Try
-                ' Top and Height catch their own errors, so a failure arrives here as -1 and is
-                ' added in. With Top 100 and a failed Height, the result is 99, not -1.
-                Return Me.Top + Me.Height
+                Return Bottom(WindowManager.Application.ActiveWindow.Title)
             Catch ex As Exception
                 Return -1
             End Try
@@ -104,7 +102,8 @@ Public Class WindowPosition
     Public Shared ReadOnly Property Bottom(ByVal WindowTitle As String) As Integer
         Get
             Try
-                Return Top(WindowTitle) + Height(WindowTitle)
+                ' A failed Top or Height lookup reaches the Catch, so the result is -1.
+                Return CType(WindowManager.AutoItx.WinGetPosY(WindowTitle, "") + WindowManager.AutoItx.WinGetPosHeight(WindowTitle, ""), Integer)
             Catch ex As Exception
                 Return -1
             End Try
@@ -114,8 +113,7 @@ Public Class WindowPosition
     Public ReadOnly Property Right() As Integer
         Get
             Try
-                ' Same rule as Bottom. Left 50 plus a failed Width gives 49.
-                Return Me.Left + Me.Width
+                Return Right(WindowManager.Application.ActiveWindow.Title)
             Catch ex As Exception
 
                 Return -1
@@ -126,7 +124,8 @@ Public Class WindowPosition
     Public Shared ReadOnly Property Right(ByVal WindowTitle As String) As Integer
         Get
             Try
-                Return Left(WindowTitle) + Width(WindowTitle)
+                ' Same rule as Bottom: a failed Left or Width lookup gives -1.
+                Return CType(WindowManager.AutoItx.WinGetPosX(WindowTitle, "") + WindowManager.AutoItx.WinGetPosWidth(WindowTitle, ""), Integer)
             Catch ex As Exception
                 Return -1
             End Try

@@ -119,11 +119,8 @@ Namespace Controls
         Public Overloads ReadOnly Property Bottom(ByVal Control As String) As Integer
             Get
                 Try
-                    ' These are two separate reads, and each catches its own failure. A failed
-                    ' read therefore adds -1 instead of failing the sum: Top 10 and Height 20 give
-                    ' 30, but a failed Height gives 9. The active window may also change between
-                    ' the two reads.
-                    Return Top(Control) + Height(Control)
+                    ' The active window's title is read once, so both reads hit the same window.
+                    Return Bottom(Common.WindowManager.Application.ActiveWindow.Title, Control)
                 Catch ex As Exception
                     Return -1
                 End Try
@@ -135,9 +132,8 @@ Namespace Controls
         Public Overloads Shared ReadOnly Property Bottom(ByVal WindowTitle As String, ByVal Control As String) As Integer
             Get
                 Try
-                    ' Top 10 plus Height 20 gives 30. The inner reads return -1 rather than throw,
-                    ' so a failure skews the sum instead of reaching this Catch.
-                    Return Top(WindowTitle, Control) + Height(WindowTitle, Control)
+                    ' Top 10 plus Height 20 gives 30. A failed read reaches this Catch.
+                    Return Common.WindowManager.AutoItx.ControlGetPosY(WindowTitle, "", Control) + Common.WindowManager.AutoItx.ControlGetPosHeight(WindowTitle, "", Control)
                 Catch ex As Exception
                     Return -1
                 End Try
@@ -150,9 +146,8 @@ Namespace Controls
         Public Overloads ReadOnly Property Right(ByVal Control As String) As Integer
             Get
                 Try
-                    ' Left 5 plus Width 100 gives 105. The two reads can hit different windows if
-                    ' the active one changes in between.
-                    Return Left(Control) + Width(Control)
+                    ' Left 5 plus Width 100 gives 105, both read from the same window.
+                    Return Right(Common.WindowManager.Application.ActiveWindow.Title, Control)
                 Catch ex As Exception
                     Return -1
                 End Try
@@ -164,9 +159,8 @@ Namespace Controls
         Public Overloads Shared ReadOnly Property Right(ByVal WindowTitle As String, ByVal Control As String) As Integer
             Get
                 Try
-                    ' Left 5 plus Width 100 gives 105. A failed inner read adds -1 instead of
-                    ' making this return -1.
-                    Return Left(WindowTitle, Control) + Width(WindowTitle, Control)
+                    ' Left 5 plus Width 100 gives 105. A failed read reaches this Catch.
+                    Return Common.WindowManager.AutoItx.ControlGetPosX(WindowTitle, "", Control) + Common.WindowManager.AutoItx.ControlGetPosWidth(WindowTitle, "", Control)
                 Catch ex As Exception
                     Return -1
                 End Try

@@ -63,9 +63,8 @@ Public Class Window
     Public ReadOnly Property Positioning() As WindowPosition
         Get
             If mobjPositioning Is Nothing Then
-                ' Built with no title. Its instance members read
-                ' WindowManager.Application.ActiveWindow.Title rather than this Window's Title.
-                mobjPositioning = New WindowPosition()
+                ' Its instance members read this Window's Title.
+                mobjPositioning = New WindowPosition(Me)
             End If
             Return mobjPositioning
         End Get
@@ -348,9 +347,10 @@ Public Class Window
                 Return objClasses
             End If
 
-            ' Split keeps empty pieces. "A" & LF & "B" & LF yields "A", "B" and "".
+            ' Split keeps empty pieces, so "A" & LF & "B" & LF yields "A", "B" and ""; the empty
+            ' ones are left out.
             For Each strClass As String In Split(strClasses, Chr(10))
-                objClasses.Add(strClass)
+                If strClass <> "" Then objClasses.Add(strClass)
             Next
 
             Return objClasses
@@ -371,7 +371,7 @@ Public Class Window
             End If
 
             For Each strClass As String In Split(strClasses, Chr(10))
-                objClasses.Add(strClass)
+                If strClass <> "" Then objClasses.Add(strClass)
             Next
 
             Return objClasses

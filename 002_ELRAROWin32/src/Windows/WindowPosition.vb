@@ -2,9 +2,16 @@ Imports ELRARO.Win32.Windows.WindowsList
 Namespace Windows
 ''' <summary>
 ''' Each measure has a Shared overload that takes a window title and an instance overload that uses
-''' the active window's title at call time. Any failure returns -1.
+''' the title of the Window given at construction, or with none the active window's title at call
+''' time. Any failure returns -1.
 ''' </summary>
 Public Class WindowPosition
+
+    Private mobjWindow As Window
+
+    Public Sub New(Optional ByVal Window As Window = Nothing)
+        mobjWindow = Window
+    End Sub
 
 #Region "Public Properties"
 
@@ -25,9 +32,9 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Width() As Integer
         Get
             Try
-                ' The title is read fresh on each call, so the result follows whichever window is
-                ' active now.
-                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                ' The title is read fresh on each call, so without a Window the result follows
+                ' whichever window is active now.
+                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
                 Return Common.WindowManager.AutoItx.WinGetPosWidth(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -52,7 +59,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Height() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
                 Return Common.WindowManager.AutoItx.WinGetPosHeight(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -77,7 +84,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property X() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
                 Return Common.WindowManager.AutoItx.WinGetPosX(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -102,7 +109,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Y() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
                 Return Common.WindowManager.AutoItx.WinGetPosY(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -130,7 +137,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Left() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
                 Return Common.WindowManager.AutoItx.WinGetPosX(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -155,7 +162,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Top() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
                 Return Common.WindowManager.AutoItx.WinGetPosY(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -171,7 +178,7 @@ Public Class WindowPosition
         Get
             Try
                 ' The right edge is left plus width, e.g. left 100 and width 640 give 740.
-                Return Left(WindowTitle) + Width(WindowTitle)
+                Return Common.WindowManager.AutoItx.WinGetPosX(WindowTitle, "") + Common.WindowManager.AutoItx.WinGetPosWidth(WindowTitle, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -181,9 +188,7 @@ Public Class WindowPosition
     Public ReadOnly Property Right() As Integer
         Get
             Try
-                ' This makes two separate lookups of the active window; both must refer to the
-                ' same window for the sum to mean anything.
-                Return Left + Width
+                Return Right(If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title)
             Catch ex As Exception
                 Return -1
             End Try
@@ -198,7 +203,7 @@ Public Class WindowPosition
         Get
             Try
                 ' For example, top 50 and height 480 give bottom 530.
-                Return Top(WindowTitle) + Height(WindowTitle)
+                Return Common.WindowManager.AutoItx.WinGetPosY(WindowTitle, "") + Common.WindowManager.AutoItx.WinGetPosHeight(WindowTitle, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -208,7 +213,7 @@ Public Class WindowPosition
     Public ReadOnly Property Bottom() As Integer
         Get
             Try
-                Return Top + Height
+                Return Bottom(If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title)
             Catch ex As Exception
                 Return -1
             End Try
@@ -232,7 +237,7 @@ Public Class WindowPosition
     Public Overloads Sub Move(ByVal X As Integer, ByVal Y As Integer)
 
         Try
-            Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
+            Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
             Common.WindowManager.AutoItx.WinMove(mstrWindowTitle, "", X, Y, -1, -1)
         Catch ex As Exception
 
@@ -243,8 +248,8 @@ Public Class WindowPosition
     Public Overloads Sub Resize(ByVal Width As Integer, ByVal Height As Integer)
 
         Try
-            Dim mstrWindowTitle As String = Common.WindowManager.Application.ActiveWindow.Title
-            ' X and Y here are this instance's properties, so the active window keeps its current
+            Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
+            ' X and Y here are this instance's properties, so the window keeps its current
             ' position while only its size changes.
             Common.WindowManager.AutoItx.WinMove(mstrWindowTitle, "", X, Y, Width, Height)
         Catch ex As Exception

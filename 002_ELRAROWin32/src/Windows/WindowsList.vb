@@ -18,7 +18,7 @@ Public Class WindowsList
         Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements System.Collections.IComparer.Compare
             Dim l_objX As Window = CType(x, Window)
             Dim l_objY As Window = CType(y, Window)
-            Return (l_objX.FullTitle < l_objY.FullTitle)
+            Return StrComp(l_objX.FullTitle, l_objY.FullTitle)
         End Function
 
     End Class
