@@ -13,6 +13,15 @@ Public Class WindowPosition
         mobjWindow = Window
     End Sub
 
+    ''' <summary>
+    ''' The title the instance members act on: the given Window's, else the active window's now.
+    ''' </summary>
+    Private ReadOnly Property Title() As String
+        Get
+            Return If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
+        End Get
+    End Property
+
 #Region "Public Properties"
 
 #Region "Width"
@@ -34,7 +43,7 @@ Public Class WindowPosition
             Try
                 ' The title is read fresh on each call, so without a Window the result follows
                 ' whichever window is active now.
-                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
+                Dim mstrWindowTitle As String = Title
                 Return Common.WindowManager.AutoItx.WinGetPosWidth(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -59,7 +68,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Height() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
+                Dim mstrWindowTitle As String = Title
                 Return Common.WindowManager.AutoItx.WinGetPosHeight(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -84,7 +93,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property X() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
+                Dim mstrWindowTitle As String = Title
                 Return Common.WindowManager.AutoItx.WinGetPosX(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -109,7 +118,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Y() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
+                Dim mstrWindowTitle As String = Title
                 Return Common.WindowManager.AutoItx.WinGetPosY(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -137,7 +146,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Left() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
+                Dim mstrWindowTitle As String = Title
                 Return Common.WindowManager.AutoItx.WinGetPosX(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -162,7 +171,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Top() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
+                Dim mstrWindowTitle As String = Title
                 Return Common.WindowManager.AutoItx.WinGetPosY(mstrWindowTitle, "")
             Catch ex As Exception
                 Return -1
@@ -188,7 +197,7 @@ Public Class WindowPosition
     Public ReadOnly Property Right() As Integer
         Get
             Try
-                Return Right(If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title)
+                Return Right(Title)
             Catch ex As Exception
                 Return -1
             End Try
@@ -213,7 +222,7 @@ Public Class WindowPosition
     Public ReadOnly Property Bottom() As Integer
         Get
             Try
-                Return Bottom(If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title)
+                Return Bottom(Title)
             Catch ex As Exception
                 Return -1
             End Try
@@ -237,7 +246,7 @@ Public Class WindowPosition
     Public Overloads Sub Move(ByVal X As Integer, ByVal Y As Integer)
 
         Try
-            Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
+            Dim mstrWindowTitle As String = Title
             Common.WindowManager.AutoItx.WinMove(mstrWindowTitle, "", X, Y, -1, -1)
         Catch ex As Exception
 
@@ -248,7 +257,7 @@ Public Class WindowPosition
     Public Overloads Sub Resize(ByVal Width As Integer, ByVal Height As Integer)
 
         Try
-            Dim mstrWindowTitle As String = If(mobjWindow, Common.WindowManager.Application.ActiveWindow).Title
+            Dim mstrWindowTitle As String = Title
             ' X and Y here are this instance's properties, so the window keeps its current
             ' position while only its size changes.
             Common.WindowManager.AutoItx.WinMove(mstrWindowTitle, "", X, Y, Width, Height)
