@@ -1,5 +1,3 @@
-Imports AutoItX3Lib
-
 Namespace Windows
     Public Class WindowClassCollection
         Inherits List(Of WindowClass)

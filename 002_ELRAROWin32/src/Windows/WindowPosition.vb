@@ -1,4 +1,3 @@
-Imports ELRARO.Win32.Windows.WindowsList
 Namespace Windows
 ''' <summary>
 ''' Each measure has a Shared overload that takes a window title and an instance overload that uses
@@ -43,8 +42,7 @@ Public Class WindowPosition
             Try
                 ' The title is read fresh on each call, so without a Window the result follows
                 ' whichever window is active now.
-                Dim mstrWindowTitle As String = Title
-                Return Common.WindowManager.AutoItx.WinGetPosWidth(mstrWindowTitle, "")
+                Return Common.WindowManager.AutoItx.WinGetPosWidth(Title, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -68,8 +66,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Height() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = Title
-                Return Common.WindowManager.AutoItx.WinGetPosHeight(mstrWindowTitle, "")
+                Return Common.WindowManager.AutoItx.WinGetPosHeight(Title, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -93,8 +90,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property X() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = Title
-                Return Common.WindowManager.AutoItx.WinGetPosX(mstrWindowTitle, "")
+                Return Common.WindowManager.AutoItx.WinGetPosX(Title, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -118,8 +114,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Y() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = Title
-                Return Common.WindowManager.AutoItx.WinGetPosY(mstrWindowTitle, "")
+                Return Common.WindowManager.AutoItx.WinGetPosY(Title, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -146,8 +141,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Left() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = Title
-                Return Common.WindowManager.AutoItx.WinGetPosX(mstrWindowTitle, "")
+                Return Common.WindowManager.AutoItx.WinGetPosX(Title, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -171,8 +165,7 @@ Public Class WindowPosition
     Public Shadows ReadOnly Property Top() As Integer
         Get
             Try
-                Dim mstrWindowTitle As String = Title
-                Return Common.WindowManager.AutoItx.WinGetPosY(mstrWindowTitle, "")
+                Return Common.WindowManager.AutoItx.WinGetPosY(Title, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -246,8 +239,7 @@ Public Class WindowPosition
     Public Overloads Sub Move(ByVal X As Integer, ByVal Y As Integer)
 
         Try
-            Dim mstrWindowTitle As String = Title
-            Common.WindowManager.AutoItx.WinMove(mstrWindowTitle, "", X, Y, -1, -1)
+            Common.WindowManager.AutoItx.WinMove(Title, "", X, Y, -1, -1)
         Catch ex As Exception
 
         End Try
@@ -257,10 +249,9 @@ Public Class WindowPosition
     Public Overloads Sub Resize(ByVal Width As Integer, ByVal Height As Integer)
 
         Try
-            Dim mstrWindowTitle As String = Title
             ' X and Y here are this instance's properties, so the window keeps its current
             ' position while only its size changes.
-            Common.WindowManager.AutoItx.WinMove(mstrWindowTitle, "", X, Y, Width, Height)
+            Common.WindowManager.AutoItx.WinMove(Title, "", X, Y, Width, Height)
         Catch ex As Exception
 
         End Try
