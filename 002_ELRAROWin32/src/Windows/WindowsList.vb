@@ -72,11 +72,11 @@ Public Class WindowsList
     ''' </summary>
     Default Public Overloads ReadOnly Property Item(ByVal WindowTitle As String) As Window
         Get
-            Dim mintIndex As Integer = IndexOf(WindowTitle)
-            If mintIndex = -1 Then
+            Dim intIndex As Integer = IndexOf(WindowTitle)
+            If intIndex = -1 Then
                 Return Nothing
             Else
-                Return Item(mintIndex)
+                Return Item(intIndex)
             End If
 
         End Get

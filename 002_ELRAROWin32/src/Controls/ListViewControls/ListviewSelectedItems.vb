@@ -76,14 +76,14 @@ Namespace Controls.ListViewControls
                     Return mobjListViewItem
                 Else
                     Dim intCurrentCount As Integer = 0
-                    ' Each Items(intType) call moves SelectedIndex, and each Selected check is a
+                    ' Each Items(intRow) call moves SelectedIndex, and each Selected check is a
                     ' separate query, so the loop makes one query per row until it finds a match.
                     ' The upper bound is read once, when the loop starts.
-                    For intType As Integer = 0 To mobjListView.Items.Count - 1
-                        If mobjListView.Items(intType).Selected Then
+                    For intRow As Integer = 0 To mobjListView.Items.Count - 1
+                        If mobjListView.Items(intRow).Selected Then
                             intCurrentCount += 1
                             If intCurrentCount - 1 = Index Then
-                                mobjListView.SelectedIndex = intType
+                                mobjListView.SelectedIndex = intRow
                                 Return mobjListViewItem
                             End If
                         End If
