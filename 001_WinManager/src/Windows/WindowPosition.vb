@@ -10,7 +10,7 @@ Public Class WindowPosition
     Public ReadOnly Property Width() As Integer
         Get
             Try
-                Return CType(WindowManager.AutoItx.WinGetPosWidth(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosWidth(WindowManager.Application.ActiveWindow.Title, "")
             Catch ex As Exception
                 ' -1 marks any failure. For Left, Top, X and Y it can also be a real off-screen
                 ' position.
@@ -22,7 +22,7 @@ Public Class WindowPosition
     Public Shared ReadOnly Property Width(ByVal WindowTitle As String) As Integer
         Get
             Try
-                Return CType(WindowManager.AutoItx.WinGetPosWidth(WindowTitle, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosWidth(WindowTitle, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -32,7 +32,7 @@ Public Class WindowPosition
     Public ReadOnly Property Height() As Integer
         Get
             Try
-                Return CType(WindowManager.AutoItx.WinGetPosHeight(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosHeight(WindowManager.Application.ActiveWindow.Title, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -42,7 +42,7 @@ Public Class WindowPosition
     Public Shared ReadOnly Property Height(ByVal WindowTitle As String) As Integer
         Get
             Try
-                Return CType(WindowManager.AutoItx.WinGetPosHeight(WindowTitle, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosHeight(WindowTitle, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -52,7 +52,7 @@ Public Class WindowPosition
     Public ReadOnly Property Top() As Integer
         Get
             Try
-                Return CType(WindowManager.AutoItx.WinGetPosY(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosY(WindowManager.Application.ActiveWindow.Title, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -62,7 +62,7 @@ Public Class WindowPosition
     Public Shared ReadOnly Property Top(ByVal WindowTitle As String) As Integer
         Get
             Try
-                Return CType(WindowManager.AutoItx.WinGetPosY(WindowTitle, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosY(WindowTitle, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -72,7 +72,7 @@ Public Class WindowPosition
     Public ReadOnly Property Left() As Integer
         Get
             Try
-                Return CType(WindowManager.AutoItx.WinGetPosX(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosX(WindowManager.Application.ActiveWindow.Title, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -82,7 +82,7 @@ Public Class WindowPosition
     Public Shared ReadOnly Property Left(ByVal WindowTitle As String) As Integer
         Get
             Try
-                Return CType(WindowManager.AutoItx.WinGetPosX(WindowTitle, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosX(WindowTitle, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -103,7 +103,7 @@ Public Class WindowPosition
         Get
             Try
                 ' A failed Top or Height lookup reaches the Catch, so the result is -1.
-                Return CType(WindowManager.AutoItx.WinGetPosY(WindowTitle, "") + WindowManager.AutoItx.WinGetPosHeight(WindowTitle, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosY(WindowTitle, "") + WindowManager.AutoItx.WinGetPosHeight(WindowTitle, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -125,7 +125,7 @@ Public Class WindowPosition
         Get
             Try
                 ' Same rule as Bottom: a failed Left or Width lookup gives -1.
-                Return CType(WindowManager.AutoItx.WinGetPosX(WindowTitle, "") + WindowManager.AutoItx.WinGetPosWidth(WindowTitle, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosX(WindowTitle, "") + WindowManager.AutoItx.WinGetPosWidth(WindowTitle, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -136,7 +136,7 @@ Public Class WindowPosition
         Get
             Try
                 ' Same reading as Left. X and Left always return the same value.
-                Return CType(WindowManager.AutoItx.WinGetPosX(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosX(WindowManager.Application.ActiveWindow.Title, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -146,7 +146,7 @@ Public Class WindowPosition
     Public Shared ReadOnly Property X(ByVal WindowTitle As String) As Integer
         Get
             Try
-                Return CType(WindowManager.AutoItx.WinGetPosX(WindowTitle, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosX(WindowTitle, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -156,7 +156,7 @@ Public Class WindowPosition
     Public ReadOnly Property Y() As Integer
         Get
             Try
-                Return CType(WindowManager.AutoItx.WinGetPosY(WindowManager.Application.ActiveWindow.Title, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosY(WindowManager.Application.ActiveWindow.Title, "")
             Catch ex As Exception
                 Return -1
             End Try
@@ -166,7 +166,7 @@ Public Class WindowPosition
     Public Shared ReadOnly Property Y(ByVal WindowTitle As String) As Integer
         Get
             Try
-                Return CType(WindowManager.AutoItx.WinGetPosY(WindowTitle, ""), Integer)
+                Return WindowManager.AutoItx.WinGetPosY(WindowTitle, "")
             Catch ex As Exception
                 Return -1
             End Try
