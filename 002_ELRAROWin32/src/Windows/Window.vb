@@ -336,27 +336,7 @@ Public Class Window
     ''' never Nothing.
     ''' </summary>
     Public Function GetClassList() As StringCollection
-
-        Dim objClasses As New StringCollection()
-
-        Try
-            Dim strClasses As String = WindowManager.AutoItx.WinGetClassList(mstrTitle, "")
-
-            ' A reply of exactly "1" is handled as no classes and gives an empty collection.
-            If strClasses = "1" Then
-                Return objClasses
-            End If
-
-            ' Split keeps empty pieces, so "A" & LF & "B" & LF yields "A", "B" and ""; the empty
-            ' ones are left out.
-            For Each strClass As String In Split(strClasses, Chr(10))
-                If strClass <> "" Then objClasses.Add(strClass)
-            Next
-
-            Return objClasses
-        Catch ex As Exception
-            Return objClasses
-        End Try
+        Return GetClassList(mstrTitle)
     End Function
 
     Public Shared Function GetClassList(ByVal WindowTitle As String) As StringCollection
@@ -366,10 +346,13 @@ Public Class Window
         Try
             Dim strClasses As String = WindowManager.AutoItx.WinGetClassList(WindowTitle, "")
 
+            ' A reply of exactly "1" is handled as no classes and gives an empty collection.
             If strClasses = "1" Then
                 Return objClasses
             End If
 
+            ' Split keeps empty pieces, so "A" & LF & "B" & LF yields "A", "B" and ""; the empty
+            ' ones are left out.
             For Each strClass As String In Split(strClasses, Chr(10))
                 If strClass <> "" Then objClasses.Add(strClass)
             Next
